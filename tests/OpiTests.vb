@@ -15,7 +15,7 @@ Public Class OpiTests
 		Return f
 	End Function
 
-	Friend Shared Sub Pump(ByVal done As Func(Of Boolean))
+	Private Shared Sub Pump(ByVal done As Func(Of Boolean))
 		Dim stopAt As Date = Now.AddSeconds(5)
 		Do Until done() OrElse Now > stopAt
 			Application.DoEvents()
@@ -40,9 +40,7 @@ Public Class OpiTests
 	End Sub
 
 	<Fact> Public Sub ApplyMakesTheFolderAndTheTimerShowsTheOperatorRecord()
-		Using f As oFmOpi = Started()
-			f.oTxFolder.Text = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
-			f.oPbApply.PerformClick()
+		Using f As oFmOpi = Applied()
 			Assert.True(Directory.Exists(f.oTxFolder.Text))
 			SetOpi(New oMdDic.utOpi With {.rTabSpdTar = 2.5, .iStpEmgTou = 3, .iCutReqTou = 7})
 			Pump(Function() f.oLbCut.Text = " 7")
