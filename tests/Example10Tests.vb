@@ -45,8 +45,12 @@ Public Class Example10Tests
 
 	<Fact> Public Sub ArraysRoundTripUnderTheLock()
 		Dim m As New MMVb("Arrays", 0, 0)
-		m.intArray = New Integer() {1, -2, 3}
-		Assert.Equal(New Integer() {1, -2, 3}, New MMVb("Arrays", 0, 0).intArray)
+		For Each values As Integer() In New Integer()() {New Integer() {1, -2, 3}, New Integer() {4}}
+			m.intArray = values
+			' The count fills all 8 bytes, so another program reads it whole.
+			Assert.Equal(CLng(values.Length), BitConverter.DoubleToInt64Bits(New MMVb("Arrays", 0).dbl))
+			Assert.Equal(values, New MMVb("Arrays", 0, 0).intArray)
+		Next
 		m.sinArray = New Single() {1.5F, -2.5F}
 		Assert.Equal(New Single() {1.5F, -2.5F}, m.sinArray)
 		m.dblArray = New Double() {0.25, 1.0E+100, -3}

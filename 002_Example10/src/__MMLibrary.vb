@@ -85,6 +85,10 @@ Public Class MMVb
 		(ByVal src As Integer, ByRef dest As Double, ByVal bytes As Integer) As Integer
 	Private Declare Function MMCopyRDV Lib "MMLibrary.dll" Alias "MMCopy" _
 		(ByRef src As Double, ByVal dest As Integer, ByVal bytes As Integer) As Integer
+	Private Declare Function MMCopyVRL Lib "MMLibrary.dll" Alias "MMCopy" _
+		(ByVal src As Integer, ByRef dest As Long, ByVal bytes As Integer) As Integer
+	Private Declare Function MMCopyRLV Lib "MMLibrary.dll" Alias "MMCopy" _
+		(ByRef src As Long, ByVal dest As Integer, ByVal bytes As Integer) As Integer
 	Private Declare Function MMCopyRV Lib "MMLibrary.dll" Alias "MMCopy" _
 		(ByRef src As Object, ByVal dest As Integer, ByVal bytes As Integer) As Integer
 
@@ -110,7 +114,7 @@ Public Class MMVb
 				End If
 			End If
 
-			MMCopyVRI(memoryAddr, numValues, Marshal.SizeOf(numValues))	' Copy number of values from index 0.
+			MMCopyVRL(memoryAddr, numValues, Marshal.SizeOf(numValues))	' Copy number of values from index 0.
 			' When the count is 0, the bounds are 0 To -1, which gives an empty array. The
 			' guard below then keeps retVal(0) from being touched.
 			ReDim retVal(0 To numValues - 1)					' Reserve space for new values.
@@ -145,7 +149,7 @@ Public Class MMVb
 
 			' The count and the values are written under the same exclusive lock, so a locked
 			' reader never sees a new count with old data.
-			MMCopyRIV(numValues, memoryAddr, Marshal.SizeOf(numValues))	' Copy number of values into index 0.
+			MMCopyRLV(numValues, memoryAddr, Marshal.SizeOf(numValues))	' Copy number of values into index 0.
 			If (numValues > 0) Then
 				MMCopyRDV(Value(0), memoryAddr + Marshal.SizeOf(numValues), numValues * Marshal.SizeOf(Value(0)))	' Copy the values.
 			End If
@@ -245,7 +249,7 @@ Public Class MMVb
 				End If
 			End If
 
-			MMCopyVRI(memoryAddr, numValues, Marshal.SizeOf(numValues))	' Copy number of values from index 0.
+			MMCopyVRL(memoryAddr, numValues, Marshal.SizeOf(numValues))	' Copy number of values from index 0.
 			ReDim retVal(0 To numValues - 1)					' Reserve space for new values.
 			If (numValues > 0) Then
 				MMCopyVRS(memoryAddr + Marshal.SizeOf(numValues), retVal(0), numValues * Marshal.SizeOf(retVal(0)))
@@ -273,7 +277,7 @@ Public Class MMVb
 				End If
 			End If
 
-			MMCopyRIV(numValues, memoryAddr, Marshal.SizeOf(numValues))	' Copy number of values into index 0.
+			MMCopyRLV(numValues, memoryAddr, Marshal.SizeOf(numValues))	' Copy number of values into index 0.
 			If (numValues > 0) Then
 				MMCopyRSV(Value(0), memoryAddr + Marshal.SizeOf(numValues), numValues * Marshal.SizeOf(Value(0)))	' Copy the values.
 			End If
@@ -314,7 +318,7 @@ Public Class MMVb
 				End If
 			End If
 
-			MMCopyVRI(memoryAddr, numValues, Marshal.SizeOf(numValues))	' Copy number of values from index 0.
+			MMCopyVRL(memoryAddr, numValues, Marshal.SizeOf(numValues))	' Copy number of values from index 0.
 			ReDim retVal(0 To numValues - 1)					' Reserve space for new values.
 			If (numValues > 0) Then
 				MMCopyVRI(memoryAddr + Marshal.SizeOf(numValues), retVal(0), numValues * Marshal.SizeOf(retVal(0)))
@@ -342,7 +346,7 @@ Public Class MMVb
 				End If
 			End If
 
-			MMCopyRIV(numValues, memoryAddr, Marshal.SizeOf(numValues))	' Copy number of values into index 0.
+			MMCopyRLV(numValues, memoryAddr, Marshal.SizeOf(numValues))	' Copy number of values into index 0.
 			If (numValues > 0) Then
 				MMCopyRIV(Value(0), memoryAddr + Marshal.SizeOf(numValues), numValues * Marshal.SizeOf(Value(0)))	' Copy the values.
 			End If
