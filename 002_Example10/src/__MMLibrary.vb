@@ -180,7 +180,13 @@ Public Class MMVb
 		myIntPtr = New IntPtr(memoryAddr)
 		mystruct = str.GetType
 		' Replaces str with a new instance, which is why the parameter is ByRef.
-		str = Marshal.PtrToStructure(myIntPtr, mystruct)
+		Try
+			str = Marshal.PtrToStructure(myIntPtr, mystruct)
+		Catch
+			' A type that cannot be marshalled must not leave the lock held.
+			If (lockNumber <> -1) Then MMLock(memoryBaseAddr, lockNumber, MirMem_UNLOCK, lockTimeout)
+			Throw
+		End Try
 
 		If (lockNumber <> -1) Then
 			retVal = MMLock(memoryBaseAddr, lockNumber, MirMem_UNLOCK, lockTimeout)	' Unlock.
@@ -207,7 +213,13 @@ Public Class MMVb
 
 		myIntPtr = New IntPtr(memoryAddr)
 		' With False, the marshaler does not free anything that the destination held before.
-		Marshal.StructureToPtr(str, myIntPtr, False)
+		Try
+			Marshal.StructureToPtr(str, myIntPtr, False)
+		Catch
+			' A type that cannot be marshalled must not leave the lock held.
+			If (lockNumber <> -1) Then MMLock(memoryBaseAddr, lockNumber, MirMem_UNLOCK, lockTimeout)
+			Throw
+		End Try
 
 		If (lockNumber <> -1) Then
 			retVal = MMLock(memoryBaseAddr, lockNumber, MirMem_UNLOCK, lockTimeout)	' Unlock.
