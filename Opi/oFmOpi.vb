@@ -54,18 +54,13 @@ Friend Class oFmOpi
 	End Sub
 	
 	Private Sub oPbApply_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles oPbApply.Click
-		init((oTxFolder.Text))
+		init(oTxFolder.Text)
 		' Polling starts only after init has run with the folder text. Until then every control
 		' keeps its designer state of disabled.
 		oTm.Enabled = True
 	End Sub
 	
 	Private Sub oPbTable_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles oPbTable.MouseDown
-        Dim Button As Short = eventArgs.Button \ &H100000
-        Dim Shift As Short = System.Windows.Forms.Control.ModifierKeys \ &H10000
-        Dim X As Single = CSng(VB6.PixelsToTwipsX(eventArgs.X))
-        Dim Y As Single = CSng(VB6.PixelsToTwipsY(eventArgs.Y))
-		
 		Select Case oPbTable.GetIndex(eventSender)
 			Case 0
 				' With oTxSpd at "100", indices 0, 1 and 2 give 10, 30 and 100. Indices 3, 4 and 5
@@ -92,12 +87,6 @@ Friend Class oFmOpi
 	End Sub
 	
 	Private Sub oPbTable_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles oPbTable.MouseUp
-        Dim Button As Short = eventArgs.Button \ &H100000
-        Dim Shift As Short = System.Windows.Forms.Control.ModifierKeys \ &H10000
-        Dim X As Single = CSng(VB6.PixelsToTwipsX(eventArgs.X))
-        Dim Y As Single = CSng(VB6.PixelsToTwipsY(eventArgs.Y))
-		Dim Index As Short = oPbTable.GetIndex(eventSender)
-		
 		' Releasing any table button sets the target back to 0, so the table moves only while a
 		' button is held.
 		umOpi.rTabSpdTar = 0

@@ -8,19 +8,6 @@ Namespace VB6
 			Return Strings.Format(Expression, Style)
 		End Function
 
-		' 1440 twips an inch, at the screen's resolution.
-		Public Function PixelsToTwipsX(ByVal X As Double) As Double
-			Using g As System.Drawing.Graphics = System.Drawing.Graphics.FromHwnd(IntPtr.Zero)
-				Return X * 1440 / g.DpiX
-			End Using
-		End Function
-
-		Public Function PixelsToTwipsY(ByVal Y As Double) As Double
-			Using g As System.Drawing.Graphics = System.Drawing.Graphics.FromHwnd(IntPtr.Zero)
-				Return Y * 1440 / g.DpiY
-			End Using
-		End Function
-
 	End Module
 
 	''' <summary>
