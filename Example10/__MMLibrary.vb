@@ -102,15 +102,15 @@ Public Class MMVb
 		Get
 			Dim retVal() As Double	' Return variable.
 			Dim numValues As Long	' Number of elements in array in memory.
-			Dim numVals As Integer	' Lock result.
+			Dim result As Integer	' Lock result.
 
 			' Need to lock during both access of counter element and array data.
 			If (lockNumber <> -1) Then
-				numVals = MMLock(memoryBaseAddr, lockNumber, MirMem_SHARED_LOCK, lockTimeout)	' Shared lock.
+				result = MMLock(memoryBaseAddr, lockNumber, MirMem_SHARED_LOCK, lockTimeout)	' Shared lock.
 				' MMLock returns 0 on success. Any nonzero code counts as True here and is
 				' thrown.
-				If (numVals) Then							' Check for failed lock.
-					Throw New MMVbException(numVals)		' Throw exception.
+				If (result) Then							' Check for failed lock.
+					Throw New MMVbException(result)		' Throw exception.
 				End If
 			End If
 
@@ -124,16 +124,16 @@ Public Class MMVb
 				MMCopyVRD(memoryAddr + Marshal.SizeOf(numValues), retVal(0), numValues * Marshal.SizeOf(retVal(0)))
 			End If
 			If (lockNumber <> -1) Then
-				numVals = MMLock(memoryBaseAddr, lockNumber, MirMem_UNLOCK, lockTimeout)	' Unlock.
-				If (numVals) Then							' Check for failed lock.
-					Throw New MMVbException(numVals)		' Throw exception.
+				result = MMLock(memoryBaseAddr, lockNumber, MirMem_UNLOCK, lockTimeout)	' Unlock.
+				If (result) Then							' Check for failed lock.
+					Throw New MMVbException(result)		' Throw exception.
 				End If
 			End If
 			dblArray = retVal						' Copy returned values.
 		End Get
 		Set(ByVal Value As Double())
 			Dim numValues As Long	' Number of elements in array.
-			Dim numVals As Integer	' Lock result.
+			Dim result As Integer	' Lock result.
 
 			' Value must not be Nothing. An empty array writes a count of 0 and no data.
 			numValues = Value.Length		' Number of values in the array.
@@ -141,9 +141,9 @@ Public Class MMVb
 			' Need to lock during both access of counter element and array data.
 			' Need to use exclusive lock to ensure coherencey of data.
 			If (lockNumber <> -1) Then
-				numVals = MMLock(memoryBaseAddr, lockNumber, MirMem_EXCLUSIVE_LOCK, lockTimeout)	' Exclusive lock.
-				If (numVals) Then							' Check for failed lock.
-					Throw New MMVbException(numVals)		' Throw exception.
+				result = MMLock(memoryBaseAddr, lockNumber, MirMem_EXCLUSIVE_LOCK, lockTimeout)	' Exclusive lock.
+				If (result) Then							' Check for failed lock.
+					Throw New MMVbException(result)		' Throw exception.
 				End If
 			End If
 
@@ -154,9 +154,9 @@ Public Class MMVb
 				MMCopyRDV(Value(0), memoryAddr + Marshal.SizeOf(numValues), numValues * Marshal.SizeOf(Value(0)))	' Copy the values.
 			End If
 			If (lockNumber <> -1) Then
-				numVals = MMLock(memoryBaseAddr, lockNumber, MirMem_UNLOCK, lockTimeout)	' Unlock.
-				If (numVals) Then							' Check for failed lock.
-					Throw New MMVbException(numVals)		' Throw exception.
+				result = MMLock(memoryBaseAddr, lockNumber, MirMem_UNLOCK, lockTimeout)	' Unlock.
+				If (result) Then							' Check for failed lock.
+					Throw New MMVbException(result)		' Throw exception.
 				End If
 			End If
 		End Set
@@ -166,22 +166,20 @@ Public Class MMVb
 	''' already hold an instance of that type.
 	''' </summary>
 	Sub getStruct(ByRef str As Object)
-		Dim retVal As Object
-		Dim myIntPtr As IntPtr
-		Dim mystruct As Type
+		Dim result As Integer
+		Dim structType As Type
 
 		If (lockNumber <> -1) Then
-			retVal = MMLock(memoryBaseAddr, lockNumber, MirMem_SHARED_LOCK, lockTimeout)	' Shared lock.
-			If (retVal <> 0) Then							' Check for failed lock.
-				Throw New MMVbException(retVal)				' Throw exception.
+			result = MMLock(memoryBaseAddr, lockNumber, MirMem_SHARED_LOCK, lockTimeout)	' Shared lock.
+			If (result <> 0) Then							' Check for failed lock.
+				Throw New MMVbException(result)				' Throw exception.
 			End If
 		End If
 
-		myIntPtr = New IntPtr(memoryAddr)
-		mystruct = str.GetType
+		structType = str.GetType
 		' Replaces str with a new instance, which is why the parameter is ByRef.
 		Try
-			str = Marshal.PtrToStructure(myIntPtr, mystruct)
+			str = Marshal.PtrToStructure(New IntPtr(memoryAddr), structType)
 		Catch
 			' A type that cannot be marshalled must not leave the lock held.
 			If (lockNumber <> -1) Then MMLock(memoryBaseAddr, lockNumber, MirMem_UNLOCK, lockTimeout)
@@ -189,9 +187,9 @@ Public Class MMVb
 		End Try
 
 		If (lockNumber <> -1) Then
-			retVal = MMLock(memoryBaseAddr, lockNumber, MirMem_UNLOCK, lockTimeout)	' Unlock.
-			If (retVal <> 0) Then							' Check for failed lock.
-				Throw New MMVbException(retVal)				' Throw exception.
+			result = MMLock(memoryBaseAddr, lockNumber, MirMem_UNLOCK, lockTimeout)	' Unlock.
+			If (result <> 0) Then							' Check for failed lock.
+				Throw New MMVbException(result)				' Throw exception.
 			End If
 		End If
 	End Sub
@@ -200,21 +198,18 @@ Public Class MMVb
 	''' lock.
 	''' </summary>
 	Sub setStruct(ByRef str As Object)
-		Dim retVal As Object
-		Dim myIntPtr As IntPtr
-		Dim mystruct As Type
+		Dim result As Integer
 
 		If (lockNumber <> -1) Then
-			retVal = MMLock(memoryBaseAddr, lockNumber, MirMem_EXCLUSIVE_LOCK, lockTimeout)	' Exclusive lock.
-			If (retVal <> 0) Then							' Check for failed lock.
-				Throw New MMVbException(retVal)				' Throw exception.
+			result = MMLock(memoryBaseAddr, lockNumber, MirMem_EXCLUSIVE_LOCK, lockTimeout)	' Exclusive lock.
+			If (result <> 0) Then							' Check for failed lock.
+				Throw New MMVbException(result)				' Throw exception.
 			End If
 		End If
 
-		myIntPtr = New IntPtr(memoryAddr)
 		' With False, the marshaler does not free anything that the destination held before.
 		Try
-			Marshal.StructureToPtr(str, myIntPtr, False)
+			Marshal.StructureToPtr(str, New IntPtr(memoryAddr), False)
 		Catch
 			' A type that cannot be marshalled must not leave the lock held.
 			If (lockNumber <> -1) Then MMLock(memoryBaseAddr, lockNumber, MirMem_UNLOCK, lockTimeout)
@@ -222,9 +217,9 @@ Public Class MMVb
 		End Try
 
 		If (lockNumber <> -1) Then
-			retVal = MMLock(memoryBaseAddr, lockNumber, MirMem_UNLOCK, lockTimeout)	' Unlock.
-			If (retVal <> 0) Then							' Check for failed lock.
-				Throw New MMVbException(retVal)				' Throw exception.
+			result = MMLock(memoryBaseAddr, lockNumber, MirMem_UNLOCK, lockTimeout)	' Unlock.
+			If (result <> 0) Then							' Check for failed lock.
+				Throw New MMVbException(result)				' Throw exception.
 			End If
 		End If
 	End Sub
@@ -251,13 +246,13 @@ Public Class MMVb
 		Get
 			Dim retVal() As Single	' Return variable.
 			Dim numValues As Long	' Number of elements in array in memory.
-			Dim numVals As Integer	' Lock result.
+			Dim result As Integer	' Lock result.
 
 			' Need to lock during both access of counter element and array data.
 			If (lockNumber <> -1) Then
-				numVals = MMLock(memoryBaseAddr, lockNumber, MirMem_SHARED_LOCK, lockTimeout)	' Shared lock.
-				If (numVals) Then							' Check for failed lock.
-					Throw New MMVbException(numVals)		' Throw exception.
+				result = MMLock(memoryBaseAddr, lockNumber, MirMem_SHARED_LOCK, lockTimeout)	' Shared lock.
+				If (result) Then							' Check for failed lock.
+					Throw New MMVbException(result)		' Throw exception.
 				End If
 			End If
 
@@ -267,25 +262,25 @@ Public Class MMVb
 				MMCopyVRS(memoryAddr + Marshal.SizeOf(numValues), retVal(0), numValues * Marshal.SizeOf(retVal(0)))
 			End If
 			If (lockNumber <> -1) Then
-				numVals = MMLock(memoryBaseAddr, lockNumber, MirMem_UNLOCK, lockTimeout)	' Unlock.
-				If (numVals) Then							' Check for failed lock.
-					Throw New MMVbException(numVals)		' Throw exception.
+				result = MMLock(memoryBaseAddr, lockNumber, MirMem_UNLOCK, lockTimeout)	' Unlock.
+				If (result) Then							' Check for failed lock.
+					Throw New MMVbException(result)		' Throw exception.
 				End If
 			End If
 			sinArray = retVal						' Copy returned values.
 		End Get
 		Set(ByVal Value As Single())
 			Dim numValues As Long	' Number of elements in array.
-			Dim numVals As Integer	' Lock result.
+			Dim result As Integer	' Lock result.
 
 			numValues = Value.Length		' Number of values in the array.
 
 			' Need to lock during both access of counter element and array data.
 			' Need to use exclusive lock to ensure coherencey of data.
 			If (lockNumber <> -1) Then
-				numVals = MMLock(memoryBaseAddr, lockNumber, MirMem_EXCLUSIVE_LOCK, lockTimeout)	' Exclusive lock.
-				If (numVals) Then							' Check for failed lock.
-					Throw New MMVbException(numVals)		' Throw exception.
+				result = MMLock(memoryBaseAddr, lockNumber, MirMem_EXCLUSIVE_LOCK, lockTimeout)	' Exclusive lock.
+				If (result) Then							' Check for failed lock.
+					Throw New MMVbException(result)		' Throw exception.
 				End If
 			End If
 
@@ -294,9 +289,9 @@ Public Class MMVb
 				MMCopyRSV(Value(0), memoryAddr + Marshal.SizeOf(numValues), numValues * Marshal.SizeOf(Value(0)))	' Copy the values.
 			End If
 			If (lockNumber <> -1) Then
-				numVals = MMLock(memoryBaseAddr, lockNumber, MirMem_UNLOCK, lockTimeout)	' Unlock.
-				If (numVals) Then							' Check for failed lock.
-					Throw New MMVbException(numVals)		' Throw exception.
+				result = MMLock(memoryBaseAddr, lockNumber, MirMem_UNLOCK, lockTimeout)	' Unlock.
+				If (result) Then							' Check for failed lock.
+					Throw New MMVbException(result)		' Throw exception.
 				End If
 			End If
 		End Set
@@ -320,13 +315,13 @@ Public Class MMVb
 		Get
 			Dim retVal() As Integer	' Return variable.
 			Dim numValues As Long	' Number of elements in array in memory.
-			Dim numVals As Integer	' Lock result.
+			Dim result As Integer	' Lock result.
 
 			' Need to lock during both access of counter element and array data.
 			If (lockNumber <> -1) Then
-				numVals = MMLock(memoryBaseAddr, lockNumber, MirMem_SHARED_LOCK, lockTimeout)	' Shared lock.
-				If (numVals) Then							' Check for failed lock.
-					Throw New MMVbException(numVals)		' Throw exception.
+				result = MMLock(memoryBaseAddr, lockNumber, MirMem_SHARED_LOCK, lockTimeout)	' Shared lock.
+				If (result) Then							' Check for failed lock.
+					Throw New MMVbException(result)		' Throw exception.
 				End If
 			End If
 
@@ -336,25 +331,25 @@ Public Class MMVb
 				MMCopyVRI(memoryAddr + Marshal.SizeOf(numValues), retVal(0), numValues * Marshal.SizeOf(retVal(0)))
 			End If
 			If (lockNumber <> -1) Then
-				numVals = MMLock(memoryBaseAddr, lockNumber, MirMem_UNLOCK, lockTimeout)	' Unlock.
-				If (numVals) Then							' Check for failed lock.
-					Throw New MMVbException(numVals)		' Throw exception.
+				result = MMLock(memoryBaseAddr, lockNumber, MirMem_UNLOCK, lockTimeout)	' Unlock.
+				If (result) Then							' Check for failed lock.
+					Throw New MMVbException(result)		' Throw exception.
 				End If
 			End If
 			intArray = retVal						' Copy returned values.
 		End Get
 		Set(ByVal Value As Integer())
 			Dim numValues As Long	' Number of elements in array.
-			Dim numVals As Integer	' Lock result.
+			Dim result As Integer	' Lock result.
 
 			numValues = Value.Length		' Number of values in the array.
 
 			' Need to lock during both access of counter element and array data.
 			' Need to use exclusive lock to ensure coherencey of data.
 			If (lockNumber <> -1) Then
-				numVals = MMLock(memoryBaseAddr, lockNumber, MirMem_EXCLUSIVE_LOCK, lockTimeout)	' Exclusive lock.
-				If (numVals) Then							' Check for failed lock.
-					Throw New MMVbException(numVals)		' Throw exception.
+				result = MMLock(memoryBaseAddr, lockNumber, MirMem_EXCLUSIVE_LOCK, lockTimeout)	' Exclusive lock.
+				If (result) Then							' Check for failed lock.
+					Throw New MMVbException(result)		' Throw exception.
 				End If
 			End If
 
@@ -363,9 +358,9 @@ Public Class MMVb
 				MMCopyRIV(Value(0), memoryAddr + Marshal.SizeOf(numValues), numValues * Marshal.SizeOf(Value(0)))	' Copy the values.
 			End If
 			If (lockNumber <> -1) Then
-				numVals = MMLock(memoryBaseAddr, lockNumber, MirMem_UNLOCK, lockTimeout)	' Unlock.
-				If (numVals) Then							' Check for failed lock.
-					Throw New MMVbException(numVals)		' Throw exception.
+				result = MMLock(memoryBaseAddr, lockNumber, MirMem_UNLOCK, lockTimeout)	' Unlock.
+				If (result) Then							' Check for failed lock.
+					Throw New MMVbException(result)		' Throw exception.
 				End If
 			End If
 		End Set
@@ -390,33 +385,31 @@ Public Class MMVb
 	Public Sub New(ByVal memName As String, ByVal offset As Integer, _
 				Optional ByVal lock As Integer = -1, Optional ByVal lockTime As Integer = 10000)
 		' Declare local variables.
-		Dim temp1 As Integer
-		Dim temp2 As Integer
-		Dim numVals As Integer	' Result code.
+		Dim baseAddr As Integer
+		Dim result As Integer	' Result code.
 
 		' Initialize MMLibrary DLL.
 		If (initialized = False) Then		' Ensure this is the first instance of the class.
-			numVals = MMInit(0)						' Initialize memory mapping library.
-			If (numVals) Then						' Check for failed initialization.
-				Throw New MMVbException(numVals)	' Throw exception.
+			result = MMInit(0)						' Initialize memory mapping library.
+			If (result) Then						' Check for failed initialization.
+				Throw New MMVbException(result)	' Throw exception.
 			End If
 			initialized = True
 		End If
 
 		' Map memory region.
 		Dim dummy As UInteger
-		' temp1 is still 0, so the flag passed is 0. The size returned by the call is not
-		' used.
-		numVals = MMMap(memName, temp1, temp2, dummy)	' Map Memory.
+		' The flag passed is 0. The size returned by the call is not used.
+		result = MMMap(memName, 0, baseAddr, dummy)	' Map Memory.
 		' The already-mapped code is accepted as success, so more than one wrapper can be
 		' created on the same name.
-		If (numVals = 0) Or (numVals = MMLIBRARY_MEMORY_ALREADY_MAPPED) Then	' Check for successful mapping.
+		If (result = 0) Or (result = MMLIBRARY_MEMORY_ALREADY_MAPPED) Then	' Check for successful mapping.
 			' set pointer to the right location
-			memoryAddr = temp2 + offset			' Set memory address to base address plus offset.
+			memoryAddr = baseAddr + offset			' Set memory address to base address plus offset.
 			' Kept apart from memoryAddr because MMLock needs the start of the area.
-			memoryBaseAddr = temp2					' Set base address for lock number.
+			memoryBaseAddr = baseAddr					' Set base address for lock number.
 		Else
-			Throw New MMVbException(numVals)		' throw exception
+			Throw New MMVbException(result)		' throw exception
 		End If
 
 		' Check lock.
